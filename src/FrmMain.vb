@@ -312,7 +312,7 @@ Public Class FrmMain
         Dim strTemp As String
         Dim strYear As String = Year(Now).ToString
         Dim strMonth As String = Month(Now).ToString
-        Dim strDay As String = Day(Now).ToString
+        Dim strDay As String = DateAndTime.Day(Now).ToString
         Dim strHour As String = Hour(Now).ToString
         Dim strMinute As String = Minute(Now).ToString
         Dim strSecond As String = Second(Now).ToString
@@ -334,7 +334,7 @@ Public Class FrmMain
         If Len(strDay) < 2 Then
             strDay = "0" & strDay
         Else
-            strDay = Day(Now).ToString
+            strDay = DateAndTime.Day(Now).ToString
         End If
         If Len(strHour) < 2 Then strHour = "0" & strHour
         If Len(strMinute) < 2 Then strMinute = "0" & strMinute
