@@ -475,7 +475,9 @@ Public Class FrmMain
     'print
     Private Sub BtnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
         Try
+            FormatChartForPrint()
             Chart1.Printing.Print(True)
+            FormatChartForScreen()
         Catch ex As Exception
             'fail silently
         End Try
