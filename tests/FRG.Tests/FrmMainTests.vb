@@ -8,7 +8,7 @@ Public Class FrmMainTests
     Private form As FrmMain
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If form Is Nothing Then Exit Sub
+        If form Is Nothing OrElse form.IsDisposed Then Exit Sub
         If form.btnStop.Enabled Then form.btnStop.PerformClick()
         form.Close()
         Pump(50)
@@ -149,9 +149,18 @@ Public Class FrmMainTests
         Assert.Contains("Path=" & Path.Combine(WavFolder, "a.wav") & vbLf, File.ReadAllText(Path.Combine(trash, "info", "a.wav.trashinfo")))
     End Sub
 
+    Private Function ClipSeconds() As Double()
+        Return Directory.GetFiles(WavFolder).OrderBy(Function(f) f).Select(
+            Function(f)
+                Using reader As New WaveFileReader(f)
+                    Return reader.TotalTime.TotalSeconds
+                End Using
+            End Function).ToArray()
+    End Function
+
     <Fact>
-    Public Sub CaptureRecordsWhileTheSignalIsAboveSquelch()
-        NewRig(1)
+    Public Sub CaptureRecordsWhileTheSignalIsAboveSquelchAndSplitsLongSignals()
+        NewRig(50)
         form = OpenMain("tone.wav")
         Click(form.btnStart)
         Assert.False(form.btnPlayerRecord.Enabled)
@@ -161,16 +170,18 @@ Public Class FrmMainTests
         PlayTone()
         Pump(1500)
         Assert.Equal(Color.Red, form.lblRecordingLED.ForeColor)
-        Pump(14000)
-        Assert.Empty(Directory.GetFiles(WavFolder))
-        Pump(1500)
-        Dim clip As String = Directory.GetFiles(WavFolder).Single()
-        Using reader As New WaveFileReader(clip)
-            Assert.InRange(reader.TotalTime.TotalSeconds, 15.9, 16.5)
-        End Using
+        ' Past 45 s the signal is split: one clip of 45 s, and after a short gap the next begins.
+        Pump(45500)
+        Assert.Equal(1, ClipSeconds().Length)
+        Assert.InRange(ClipSeconds()(0), 44.9, 45.5)
+        ' The tone ends at 50 s; the second clip is saved once the signal is below squelch and 16 s have passed.
+        Pump(15500)
+        Assert.InRange(ClipSeconds().Last(), 15.9, 16.5)
         Assert.Equal(SystemColors.ControlLight, form.lblRecordingLED.ForeColor)
         Click(form.btnStop)
         Assert.True(form.btnPlayerRecord.Enabled AndAlso form.drpInputDeviceList.Enabled)
+        form.Close()
+        Assert.True(form.IsDisposed)
     End Sub
 
     <Fact>
