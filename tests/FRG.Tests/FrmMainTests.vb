@@ -1,4 +1,3 @@
-Imports System.Text.RegularExpressions
 Imports NAudio.Wave
 
 ''' <summary>One test a job of ../shared/jobs.md, through FrmMain as the program makes it, under Xvfb.</summary>
