@@ -171,8 +171,8 @@ Public Class FrmMainTests
         Assert.Equal(Color.Red, form.lblRecordingLED.ForeColor)
         ' Past 45 s the signal is split: one clip of 45 s, and after a short gap the next begins.
         Pump(45500)
-        Assert.Equal(1, ClipSeconds().Length)
-        Assert.InRange(ClipSeconds()(0), 44.9, 45.5)
+        Dim first As Double = Assert.Single(ClipSeconds())
+        Assert.InRange(first, 44.9, 45.5)
         ' The tone ends at 50 s; the second clip is saved once the signal is below squelch and 16 s have passed.
         Pump(15500)
         Assert.InRange(ClipSeconds().Last(), 15.9, 16.5)
