@@ -194,6 +194,12 @@ Public Class FrmMain
             btnStop.Enabled = False
             IsCapturing = False
             dtmCaptureEndDate = Now
+            If IsRecording Then
+                StopRecorder()
+                lblRecordingLED.ForeColor = SystemColors.ControlLight
+                IsRecording = False
+                PopulateFileList()
+            End If
         Catch ex As Exception
             'fail silently
         End Try
@@ -264,7 +270,7 @@ Public Class FrmMain
                         Else
                             If aryDataLabels(intAry) <> strLabel Then
                                 'check to see if we skipped any hours.  (Computer could have been off for a while)
-                                Dim dblHours As Double = (Now - dtmLastUpdated).TotalHours
+                                Dim dblHours As Double = (Now.Date.AddHours(Now.Hour) - dtmLastUpdated.Date.AddHours(dtmLastUpdated.Hour)).TotalHours
                                 Debug.Print("Total Hours: " & dblHours)
                                 dblHours = Int(dblHours)
 
@@ -275,6 +281,13 @@ Public Class FrmMain
                                 'if we've wrapped around the array, fill up the most recent position,
                                 'and stop the charting.
                                 If intAry > 719 Then
+                                    intAry = 719
+                                    If IsRecording Then
+                                        StopRecorder()
+                                        lblRecordingLED.ForeColor = SystemColors.ControlLight
+                                        IsRecording = False
+                                        PopulateFileList()
+                                    End If
                                     ActivateRecorderFeature()
                                     drpInputDeviceList.Enabled = True
                                     btnStart.Enabled = True

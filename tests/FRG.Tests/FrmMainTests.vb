@@ -19,10 +19,14 @@ Public Class FrmMainTests
             Function(item) item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text).ToArray()).ToArray()
     End Function
 
-    Private Function HourCount() As Double
+    Private Function SlotCount(slot As Integer) As Double
         form.Chart1.Refresh()
-        Return form.Chart1.GraphPane.CurveList(0).Points(Now.Hour).Y
+        Return form.Chart1.GraphPane.CurveList(0).Points(slot).Y
     End Function
+
+    Private Sub SetField(name As String, value As Object)
+        GetType(FrmMain).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(form, value)
+    End Sub
 
     <Fact>
     Public Sub StartShowsDefaultsAndMakesTheFolder()
@@ -104,7 +108,7 @@ Public Class FrmMainTests
         NewRig(1)
         WriteTone(Path.Combine(WavFolder, "a.wav"), 16, 0.1)
         WriteTone(Path.Combine(WavFolder, "b.wav"), 2.5, 0.1)
-        Dim captured As String = File.GetLastAccessTime(Path.Combine(WavFolder, "a.wav")).ToString()
+        Dim captured As String = File.GetLastWriteTime(Path.Combine(WavFolder, "a.wav")).ToString()
         form = OpenMain()
         Dim list As String()() = Rows().OrderBy(Function(r) r(0)).ToArray()
         Assert.Equal({"a.wav", "00:00:16", "250 KB", captured}, list(0))
@@ -177,7 +181,12 @@ Public Class FrmMainTests
         Pump(15500)
         Assert.InRange(ClipSeconds().Last(), 15.9, 16.5)
         Assert.Equal(SystemColors.ControlLight, form.lblRecordingLED.ForeColor)
+        ' Stop Capture while a clip is recording saves that clip.
+        PlayTone()
+        Pump(1500)
         Click(form.btnStop)
+        Assert.Equal(3, ClipSeconds().Length)
+        Assert.Equal(SystemColors.ControlLight, form.lblRecordingLED.ForeColor)
         Assert.True(form.btnPlayerRecord.Enabled AndAlso form.drpInputDeviceList.Enabled)
         form.Close()
         Assert.True(form.IsDisposed)
@@ -191,9 +200,27 @@ Public Class FrmMainTests
         Click(form.btnStart)
         PlayTone()
         Pump(5000)
-        Assert.InRange(HourCount(), 2, 4)
+        Assert.InRange(SlotCount(Now.Hour), 2, 4)
         Click(form.btnStop)
         Assert.Equal(started.ToString("ddd MMM dd yyyy HH:mm") & " through " & Now.ToString("ddd MMM dd yyyy HH:mm"), form.Chart1.Titles(1).Text)
+        ' A slot opened at the end of an hour: a signal two hour boundaries later lands two slots on.
+        Dim hourStart As Date = Now.Date.AddHours(Now.Hour)
+        SetField("intAry", 100)
+        SetField("dtmLastUpdated", hourStart.AddSeconds(-3601))
+        Click(form.btnStart)
+        PlayTone()
+        Pump(2500)
+        Click(form.btnStop)
+        Assert.Equal(0.0, SlotCount(101))
+        Assert.InRange(SlotCount(102), 1, 3)
+        ' Past the last slot capture stops, and stops again at the next signal after a restart.
+        SetField("intAry", 719)
+        For pass As Integer = 1 To 2
+            Click(form.btnStart)
+            PlayTone()
+            Pump(2500)
+            Assert.True(form.btnStart.Enabled)
+        Next
     End Sub
 
     <Fact>
