@@ -154,7 +154,7 @@ Public Class FrmMain
             End If
 
             'retrieve the selected file from the list and play it.
-            My.Computer.Audio.Play(strFilePath & ListView1.Items(ListView1.FocusedItem.Index).SubItems(0).Text)
+            My.Computer.Audio.Play(strFilePath & ListView1.SelectedItems(0).SubItems(0).Text)
             Exit Sub
 
         Catch ex As Exception
@@ -427,7 +427,7 @@ Public Class FrmMain
                 ' Duration, Size, Date captured.
                 ListView1.Items.Item(i).SubItems.Add(strLength)
                 ListView1.Items.Item(i).SubItems.Add(strSize & " KB")
-                ListView1.Items.Item(i).SubItems.Add(fi.LastAccessTime)
+                ListView1.Items.Item(i).SubItems.Add(fi.LastWriteTime)
                 i = i + 1
             Next
             i = 0
