@@ -34,7 +34,7 @@ Public Class FrmMain
     ''' <summary>
     ''' Ends in a backslash because file names are appended directly.
     ''' </summary>
-    Private strFilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal).ToString & "\FRG\wav\"
+    Private strFilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\FRG\wav\"
     ''' <summary>
     ''' Field initializers run during construction, so GetFilename is called before the form loads.
     ''' Every save recomputes this.
@@ -300,7 +300,7 @@ Public Class FrmMain
                                     aryDataLabels(intAry) = strLabel
                                     ' This point is short-lived, since FormatChartForScreen below
                                     ' clears and rebuilds all 720 points from the arrays.
-                                    Chart1.Series("HeatMap").Points.AddXY(aryDataLabels(intAry), CInt(0))
+                                    Chart1.Series("HeatMap").Points.AddXY(aryDataLabels(intAry), 0)
                                 End If
                             Else 'it's a repeat of the last hour, just increment the value
                                 'Do Nothing Here
