@@ -322,7 +322,6 @@ Public Class FrmMain
 
     'this function builds the file name when requested.
     Private Function GetFilename() As String
-        Dim strTemp As String
         Dim strYear As String = Year(Now).ToString
         Dim strMonth As String = Month(Now).ToString
         Dim strDay As String = DateAndTime.Day(Now).ToString
@@ -331,8 +330,7 @@ Public Class FrmMain
         Dim strSecond As String = Second(Now).ToString
 
         'add leading zeros to the portions that need it.
-        strTemp = Year(Now).ToString
-        Select Case strTemp
+        Select Case strYear
             Case 1
                 strYear = "000" & strYear
             Case 2
@@ -416,8 +414,7 @@ Public Class FrmMain
                 If Len(reader.TotalTime.ToString()) = 8 Then
                     strLength = reader.TotalTime.ToString()
                 Else
-                    strLength = InStr(reader.TotalTime.ToString(), ".")
-                    strLength = Strings.Left(reader.TotalTime.ToString(), CDbl(strLength) - 1)
+                    strLength = Strings.Left(reader.TotalTime.ToString(), InStr(reader.TotalTime.ToString(), ".") - 1)
                 End If
                 ' Closing releases the file handle, so the clip can later be played or recycled.
                 reader.Close()
@@ -535,10 +532,8 @@ Public Class FrmMain
             Chart1.ChartAreas(0).CursorX.AutoScroll = True
             Chart1.ChartAreas(0).AxisX.ScaleView.Zoomable = True
             Chart1.ChartAreas(0).AxisX.ScaleView.SizeType = DataVisualization.Charting.DateTimeIntervalType.Hours
-            Dim intMin As Integer = 0
-            Dim intMax As Integer = intScreenSize
             ' Zoom always returns the view to slot 0, dropping any scroll position.
-            Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(intMin, intMax)
+            Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(0, intScreenSize)
             Chart1.ChartAreas(0).AxisX.ScrollBar.ButtonStyle = DataVisualization.Charting.ScrollBarButtonStyles.SmallScroll
             ' One scroll click moves a full view width.
             Chart1.ChartAreas(0).AxisX.ScaleView.SmallScrollSize = intScreenSize
@@ -587,9 +582,7 @@ Public Class FrmMain
             Chart1.ChartAreas(0).CursorX.AutoScroll = True
             Chart1.ChartAreas(0).AxisX.ScaleView.Zoomable = True
             Chart1.ChartAreas(0).AxisX.ScaleView.SizeType = DataVisualization.Charting.DateTimeIntervalType.Hours
-            Dim intMin As Integer = 0
-            Dim intMax As Integer = intScreenSize
-            Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(intMin, intMax)
+            Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(0, intScreenSize)
             Chart1.ChartAreas(0).AxisX.ScrollBar.ButtonStyle = DataVisualization.Charting.ScrollBarButtonStyles.SmallScroll
             Chart1.ChartAreas(0).AxisX.ScaleView.SmallScrollSize = intScreenSize
 
@@ -639,9 +632,7 @@ Public Class FrmMain
         Chart1.ChartAreas(0).CursorX.AutoScroll = True
         Chart1.ChartAreas(0).AxisX.ScaleView.Zoomable = True
         Chart1.ChartAreas(0).AxisX.ScaleView.SizeType = DataVisualization.Charting.DateTimeIntervalType.Hours
-        Dim intMin As Integer = 0
-        Dim intMax As Integer = intScreenSize
-        Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(intMin, intMax)
+        Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(0, intScreenSize)
         Chart1.ChartAreas(0).AxisX.ScrollBar.ButtonStyle = DataVisualization.Charting.ScrollBarButtonStyles.SmallScroll
         Chart1.ChartAreas(0).AxisX.ScaleView.SmallScrollSize = intScreenSize
 
