@@ -1,6 +1,6 @@
 Imports NAudio.Wave
 
-''' <summary>One test a job of ../shared/jobs.md, through FrmMain as the program makes it, under Xvfb.</summary>
+''' <summary>One test a job of FRG, through FrmMain as the program makes it, under Xvfb.</summary>
 Public Class FrmMainTests
     Implements IDisposable
 
