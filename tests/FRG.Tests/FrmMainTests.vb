@@ -202,7 +202,10 @@ Public Class FrmMainTests
         Pump(5000)
         Assert.InRange(SlotCount(Now.Hour), 2, 4)
         Click(form.btnStop)
-        Assert.Equal(started.ToString("ddd MMM dd yyyy HH:mm") & " through " & Now.ToString("ddd MMM dd yyyy HH:mm"), form.Chart1.Titles(1).Text)
+        ' The subtitle's end is the time of the last chart refresh, at the last counted second.
+        Dim range As String() = Split(form.Chart1.Titles(1).Text, " through ")
+        Assert.Equal(started.ToString("ddd MMM dd yyyy HH:mm"), range(0))
+        Assert.Contains(range(1), {started.ToString("ddd MMM dd yyyy HH:mm"), Now.ToString("ddd MMM dd yyyy HH:mm")})
         ' A slot opened at the end of an hour: a signal two hour boundaries later lands two slots on.
         Dim hourStart As Date = Now.Date.AddHours(Now.Hour)
         SetField("intAry", 100)
