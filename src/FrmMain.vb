@@ -282,18 +282,7 @@ Public Class FrmMain
                                 'and stop the charting.
                                 If intAry > 719 Then
                                     intAry = 719
-                                    If IsRecording Then
-                                        StopRecorder()
-                                        lblRecordingLED.ForeColor = SystemColors.ControlLight
-                                        IsRecording = False
-                                        PopulateFileList()
-                                    End If
-                                    ActivateRecorderFeature()
-                                    drpInputDeviceList.Enabled = True
-                                    btnStart.Enabled = True
-                                    btnStop.Enabled = False
-                                    IsCapturing = False
-                                    dtmCaptureEndDate = Now
+                                    BtnStop_Click(sender, e)
                                     Exit Sub
                                 Else
                                     dtmLastUpdated = Now
